@@ -32,6 +32,31 @@ Partial Public Class FrmResultList
         AddHandler Load, AddressOf FrmResultList_Load
     End Sub
 
+    ''' <summary>
+    ''' Restores the title and the rows that FrmResultList_Closing saved in AQTLIST.DAT; without
+    ''' the file the designer defaults stay.
+    ''' </summary>
+    Private Sub FrmResultList_Load(sender As Object, e As EventArgs)
+        Dim ii As Integer
+        Dim FileNo2 As Short
+
+        If Not File.Exists(DefDirTxt & "AQTLIST.DAT") Then Exit Sub
+        FileNo2 = FreeFile()
+        FileOpen(FileNo2, DefDirTxt & "AQTLIST.DAT", OpenMode.Input)
+        Input(FileNo2, DumT)
+        TxbHyodai.Text = DumT
+        Do Until EOF(FileNo2)
+            ii = CustomDataGridView3.Rows.Add()
+            Input(FileNo2, DumT)
+            CustomDataGridView3.Rows(ii).Cells(1).Value = DumT
+            Input(FileNo2, DumT)
+            CustomDataGridView3.Rows(ii).Cells(2).Value = DumT
+            Input(FileNo2, DumT)
+            CustomDataGridView3.Rows(ii).Cells(4).Value = DumT
+        Loop
+        FileClose(FileNo2)
+    End Sub
+
     Private Sub CustomDataGridView3_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles CustomDataGridView3.CellContentClick
         '    クリックされたセルのインデックス
         Dim dgv As DataGridView = CType(sender, DataGridView)
@@ -54,7 +79,7 @@ Partial Public Class FrmResultList
                     Dres = .ShowDialog()
                     If Dres = Windows.Forms.DialogResult.OK Then
                         OFName = .FileName
-                        Peace = Split(.FileName, "\") 'ディレクトリ名を”\”で分割
+                        Peace = Split(.FileName, IO.Path.DirectorySeparatorChar) 'ディレクトリ名を区切り文字で分割
 
                         ' Drops the last 6 characters, the two-digit serial and ".aqt", keeping
                         ' the base name. For example, "ABC05.aqt" gives "ABC".
