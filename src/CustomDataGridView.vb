@@ -2,6 +2,15 @@ Public Class CustomDataGridView
     Inherits System.Windows.Forms.DataGridView
 
     ''' <summary>
+    ''' On entry with no current cell, the first cell becomes current, as the grid does on Windows;
+    ''' the forms' Leave handlers read CurrentCell.
+    ''' </summary>
+    Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
+        If Me.CurrentCell Is Nothing AndAlso Me.Rows.Count > 0 Then Me.CurrentCell = Me.Rows(0).Cells(0)
+        MyBase.OnEnter(e)
+    End Sub
+
+    ''' <summary>
     ''' Enter while a cell is being edited acts as Tab and moves to the next cell.
     ''' </summary>
     Protected Overrides Function ProcessDialogKey(ByVal _
