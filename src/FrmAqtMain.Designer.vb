@@ -22,6 +22,10 @@ Partial Class FrmAqtMain
     'コード エディターを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.LblTest = New System.Windows.Forms.Label()
+        Me.BtnOpen = New System.Windows.Forms.Button()
+        Me.BtnSaveAs = New System.Windows.Forms.Button()
+        Me.BtnDSPrint = New System.Windows.Forms.Button()
         Me.BtnResultList = New System.Windows.Forms.Button()
         Me.BtnOption = New System.Windows.Forms.Button()
         Me.BtnReadme = New System.Windows.Forms.Button()
@@ -29,7 +33,46 @@ Partial Class FrmAqtMain
         Me.BtnQuit = New System.Windows.Forms.Button()
         Me.PrintDataSheet1 = New System.Drawing.Printing.PrintDocument()
         Me.DSPreviewDialog1 = New System.Windows.Forms.PrintPreviewDialog()
+        Me.AqtOpenDialog = New System.Windows.Forms.OpenFileDialog()
+        Me.AqtSaveDialog = New System.Windows.Forms.SaveFileDialog()
         Me.SuspendLayout()
+        '
+        'LblTest
+        '
+        Me.LblTest.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.LblTest.Location = New System.Drawing.Point(24, 22)
+        Me.LblTest.Name = "LblTest"
+        Me.LblTest.Size = New System.Drawing.Size(452, 78)
+        Me.LblTest.TabIndex = 8
+        Me.LblTest.Text = "試験ファイルを開いてください。"
+        Me.LblTest.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'BtnOpen
+        '
+        Me.BtnOpen.Location = New System.Drawing.Point(24, 130)
+        Me.BtnOpen.Name = "BtnOpen"
+        Me.BtnOpen.Size = New System.Drawing.Size(140, 32)
+        Me.BtnOpen.TabIndex = 0
+        Me.BtnOpen.Text = "ファイルを開く(&O)"
+        Me.BtnOpen.UseVisualStyleBackColor = True
+        '
+        'BtnSaveAs
+        '
+        Me.BtnSaveAs.Location = New System.Drawing.Point(180, 130)
+        Me.BtnSaveAs.Name = "BtnSaveAs"
+        Me.BtnSaveAs.Size = New System.Drawing.Size(140, 32)
+        Me.BtnSaveAs.TabIndex = 1
+        Me.BtnSaveAs.Text = "名前を付けて保存(&A)"
+        Me.BtnSaveAs.UseVisualStyleBackColor = True
+        '
+        'BtnDSPrint
+        '
+        Me.BtnDSPrint.Location = New System.Drawing.Point(336, 130)
+        Me.BtnDSPrint.Name = "BtnDSPrint"
+        Me.BtnDSPrint.Size = New System.Drawing.Size(140, 32)
+        Me.BtnDSPrint.TabIndex = 2
+        Me.BtnDSPrint.Text = "データシート印刷(&P)"
+        Me.BtnDSPrint.UseVisualStyleBackColor = True
         '
         'BtnResultList
         '
@@ -90,6 +133,15 @@ Partial Class FrmAqtMain
         Me.DSPreviewDialog1.UseAntiAlias = True
         Me.DSPreviewDialog1.Visible = False
         '
+        'AqtOpenDialog
+        '
+        Me.AqtOpenDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt|すべてのファイル (*.*)|*.*"
+        '
+        'AqtSaveDialog
+        '
+        Me.AqtSaveDialog.DefaultExt = "aqt"
+        Me.AqtSaveDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt"
+        '
         'FrmAqtMain
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
@@ -100,6 +152,10 @@ Partial Class FrmAqtMain
         Me.Controls.Add(Me.BtnReadme)
         Me.Controls.Add(Me.BtnOption)
         Me.Controls.Add(Me.BtnResultList)
+        Me.Controls.Add(Me.BtnDSPrint)
+        Me.Controls.Add(Me.BtnSaveAs)
+        Me.Controls.Add(Me.BtnOpen)
+        Me.Controls.Add(Me.LblTest)
         Me.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.Name = "FrmAqtMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
@@ -108,6 +164,10 @@ Partial Class FrmAqtMain
 
     End Sub
 
+    Friend WithEvents LblTest As Label
+    Friend WithEvents BtnOpen As Button
+    Friend WithEvents BtnSaveAs As Button
+    Friend WithEvents BtnDSPrint As Button
     Friend WithEvents BtnResultList As Button
     Friend WithEvents BtnOption As Button
     Friend WithEvents BtnReadme As Button
@@ -115,4 +175,6 @@ Partial Class FrmAqtMain
     Friend WithEvents BtnQuit As Button
     Friend WithEvents PrintDataSheet1 As System.Drawing.Printing.PrintDocument
     Friend WithEvents DSPreviewDialog1 As PrintPreviewDialog
+    Friend WithEvents AqtOpenDialog As OpenFileDialog
+    Friend WithEvents AqtSaveDialog As SaveFileDialog
 End Class

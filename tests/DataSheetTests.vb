@@ -1,0 +1,74 @@
+Imports System.Drawing.Printing
+
+Public Class DataSheetTests
+
+    Private ReadOnly Dir As String = NewFolder()
+
+    ''' <summary>
+    ''' The hand-made test of AqtModuleTests (k = 3.06E-3 cm/sec) with one excluded point.
+    ''' </summary>
+    Private Function WriteTest(name As String, bor As String) As String
+        Return WriteFile(Dir, name, """AQT002"",""調査""", """" & bor & """,10,12,5,4.5", "2,5,0,4",
+                         "0,"""","""",""""", """re"",""se"",""r"",""ve""", """記事""", "0,0", "105,2100",
+                         "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0", "210,5,1")
+    End Function
+
+    <Fact>
+    Sub ContinuousPrint_FromTheList_GivesOneSheetPerNumberedFile()
+        WriteTest("BOR00.AQT", "B-1")
+        WriteTest("BOR01.AQT", "B-2")
+        Dim main As FrmAqtMain = Global.WindowsAppTest1.My.MyProject.Forms.FrmAqtMain
+        main.Show()
+        DefDirTxt = Dir
+        Dim preview As New PreviewPrintController()
+        main.PrintDataSheet1.PrintController = preview
+
+        Dim list As New FrmResultList()
+        list.Show()
+        list.CustomDataGridView3.Rows.Add(Nothing, Dir, "BOR")
+        list.ChkPreView.Checked = False
+        list.BtnContPrint.PerformClick()
+        list.Close()
+        main.Close()
+
+        Assert.Equal(2, preview.GetPreviewPageInfo().Length)
+        Assert.Equal(1, pageCount)
+        ' The second sheet read and computed the second file.
+        Assert.Equal({"B-2", "3.06", "-3"}, {BorNoTxt, K88, KEX})
+    End Sub
+
+    <Fact>
+    Sub OpenTest_ShowsTheTestAndItsCoefficient()
+        Dim main As New FrmAqtMain()
+        main.Show()
+        main.OpenTest(WriteTest("O.AQT", "B-7"))
+        Assert.Equal("孔番：B-7　　試験深度：10.00～12.00 (GL-m)" & vbCrLf & "Q = 20.00 l/min　　k = 3.06×10-3 cm/sec",
+                     main.LblTest.Text)
+        main.Close()
+    End Sub
+
+    <Fact>
+    Sub OpenAndSave_TurnsAnAQTM01FileIntoAQT002WithTheSameReadings()
+        Dim main As New FrmAqtMain()
+        main.Show()
+        ' An AQTM01 file keeps the Keisan and NN99 that were set before.
+        Keisan = 0
+        NN99 = 4
+        main.OpenTest(WriteFile(Dir, "M.AQT", "AQTM01", "B-8", "深度", "10 12", "水位", "5 4.5", "揚水",
+                                "50 1000", "105 1100", "WL", "7 6.2", "15 5.9", "35 5.6", "105 5.3", "E"))
+        main.SaveTest(Dir & "M2.AQT")
+        main.Close()
+        Dim saved() As String = {Qtxt, K88, KEX}
+        Array.Clear(wwl2, 0, wwl2.Length)
+
+        ReadFile(Dir & "M2.AQT")
+        Assert.Equal("AQT002", FileVer)
+        Assert.Equal("B-8", BorNoTxt)
+        Assert.Equal({10.0F, 12.0F, 5.0F, 4.5F}, {Dp1, Dp2, W0, W1})
+        Assert.Equal({2, 4}, {N1, N2})
+        Assert.Equal({50.0F, 1000.0F, 105.0F, 1100.0F}, {qt1(1), qq1(1), qt1(2), qq1(2)})
+        Assert.Equal({105.0F, 5.3F}, {wt2(4), wwl2(4)})
+        Assert.Equal({"20.00", "3.06", "-3"}, saved)
+        Assert.Equal(saved, {Qtxt, K88, KEX})
+    End Sub
+End Class
