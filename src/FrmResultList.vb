@@ -40,6 +40,7 @@ Partial Public Class FrmResultList
         Dim ii As Integer
         Dim FileNo2 As Short
 
+        FrmAqtMain.PreviewPrints(IchiranPreviewDialog1)
         If Not File.Exists(DefDirTxt & "AQTLIST.DAT") Then Exit Sub
         FileNo2 = FreeFile()
         FileOpen(FileNo2, DefDirTxt & "AQTLIST.DAT", OpenMode.Input)
