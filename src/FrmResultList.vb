@@ -46,6 +46,7 @@ Partial Public Class FrmResultList
         FileOpen(FileNo2, DefDirTxt & "AQTLIST.DAT", OpenMode.Input)
         Input(FileNo2, DumT)
         TxbHyodai.Text = DumT
+        CustomDataGridView3.Rows.Clear()
         Do Until EOF(FileNo2)
             ii = CustomDataGridView3.Rows.Add()
             Input(FileNo2, DumT)
