@@ -436,7 +436,8 @@ Partial Public Class FrmResultList
         Dim DumQ As Single
 
         gyo = 0
-        MaxLen = 0
+        ' The text file's heading 孔番 takes 4 columns, so the borehole column is at least that wide.
+        MaxLen = 4
 
         ' Cleared so rows from a longer earlier run do not reappear.
         Array.Clear(TxtLine, 0, TxtLine.Length)
