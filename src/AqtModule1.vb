@@ -361,16 +361,17 @@ Module AqtModule1
         nncalc()
         FileNum = FreeFile()
         FileOpen(FileNum, SVName, OpenMode.Output)
-        ' Field order must match the AQT002 branch of ReadFile.
-        WriteLine(FileNum, "AQT002", Chosamei)
+        ' Field order must match the AQT002 branch of ReadFile. Strings that no reader has set are
+        ' Nothing, which the runtime writes as #ERROR 448#, so & "" writes them as "".
+        WriteLine(FileNum, "AQT002", Chosamei & "")
         WriteLine(FileNum, BorNoTxt, Dp1, Dp2, W0, W1) '前データ
         ' N1 + 1 flow rows are written (indices 0..N1); ReadFile subtracts 1 again.
         WriteLine(FileNum, N1 + 1, N2, test, NN99)
 
-        WriteLine(FileNum, Keisan, Qtxt, K88, KEX) '後データ
+        WriteLine(FileNum, Keisan, Qtxt & "", K88 & "", KEX & "") '後データ
         ' ReadFile reads these four fields into DumT and discards them.
         WriteLine(FileNum, "re", "se", "r", "ve")
-        WriteLine(FileNum, kiji)
+        WriteLine(FileNum, kiji & "")
 
         For j = 0 To N1
             WriteLine(FileNum, qt1(j), qq1(j))

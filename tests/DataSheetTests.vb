@@ -51,9 +51,11 @@ Public Class DataSheetTests
     Sub OpenAndSave_TurnsAnAQTM01FileIntoAQT002WithTheSameReadings()
         Dim main As New FrmAqtMain()
         main.Show()
-        ' An AQTM01 file keeps the Keisan and NN99 that were set before.
+        ' An AQTM01 file keeps the Keisan, NN99, Chosamei and kiji set before, here as at start.
         Keisan = 0
         NN99 = 4
+        Chosamei = Nothing
+        kiji = Nothing
         main.OpenTest(WriteFile(Dir, "M.AQT", "AQTM01", "B-8", "深度", "10 12", "水位", "5 4.5", "揚水",
                                 "50 1000", "105 1100", "WL", "7 6.2", "15 5.9", "35 5.6", "105 5.3", "E"))
         main.SaveTest(Dir & "M2.AQT")
@@ -63,7 +65,7 @@ Public Class DataSheetTests
 
         ReadFile(Dir & "M2.AQT")
         Assert.Equal("AQT002", FileVer)
-        Assert.Equal("B-8", BorNoTxt)
+        Assert.Equal({"B-8", "", ""}, {BorNoTxt, Chosamei, kiji})
         Assert.Equal({10.0F, 12.0F, 5.0F, 4.5F}, {Dp1, Dp2, W0, W1})
         Assert.Equal({2, 4}, {N1, N2})
         Assert.Equal({50.0F, 1000.0F, 105.0F, 1100.0F}, {qt1(1), qq1(1), qt1(2), qq1(2)})
