@@ -773,12 +773,13 @@ Partial Public Class FrmResultList
 
         FileNo2 = FreeFile()
         ' Overwrites AQTLIST.DAT in DefDirTxt with the title and each grid row that has a file
-        ' name. WriteLine writes quoted, comma-separated fields that Input can read back.
+        ' name. WriteLine writes quoted, comma-separated fields that Input can read back; an empty
+        ' stratum cell holds Nothing, which the runtime writes as #ERROR 448#, so & "" makes it "".
         FileOpen(FileNo2, DefDirTxt & "AQTLIST.DAT", OpenMode.Output)
         WriteLine(FileNo2, ChisoTxt(0))
         For ii = 0 To BVNums
             If IchiranTxt(1, ii) <> "" Then
-                WriteLine(FileNo2, IchiranTxt(0, ii), IchiranTxt(1, ii), IchiranTxt(2, ii))
+                WriteLine(FileNo2, IchiranTxt(0, ii), IchiranTxt(1, ii), IchiranTxt(2, ii) & "")
             End If
         Next
 
