@@ -50,4 +50,71 @@ Public Class ResultListTests
         Assert.Equal(1, pageCount)
         list.Dispose()
     End Sub
+    ''' <summary>
+    ''' Two numbered tests of the hand-made data (k = 3.06E-3 and 2.19E-3 cm/sec) and a stratum file.
+    ''' </summary>
+    Private Function ListWithTwoTests() As FrmResultList
+        For Each t In {"00,10,12,2100", "01,14,16,1500"}
+            Dim v() As String = t.Split(","c)
+            WriteFile(Dir, "BOR" & v(0) & ".AQT", """AQT002"",""調査""", """B-1""," & v(1) & "," & v(2) & ",5,4.5",
+                      "2,4,0,4", "0,"""","""",""""", """re"",""se"",""r"",""ve""", """""", "0,0", "105," & v(3),
+                      "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0")
+        Next
+        WriteFile(Dir, "BOR.CLM", "11,""粘性土""", "15,""砂質土""", "20,""礫混り土""")
+        ' The main window sets the units of k, as when the program starts.
+        Dim main As New FrmAqtMain()
+        main.Show()
+        main.Close()
+        DefDirTxt = Dir
+        Dim list As New FrmResultList()
+        list.Show()
+        list.CustomDataGridView3.Rows.Clear()
+        list.CustomDataGridView3.Rows.Add(Nothing, Dir, "BOR", Nothing, Dir & "BOR.CLM")
+        Return list
+    End Function
+
+    <Fact>
+    Sub TextFile_WritesOneRowPerNumberedTest()
+        Dim list = ListWithTwoTests()
+        AnswerFileDialog(Dir & "list.txt")
+        list.BtnTextFile.PerformClick()
+        list.Close()
+
+        Dim lines() As String = File.ReadAllLines(Dir & "list.txt")
+        Assert.Equal("表　　簡易揚水試験結果一覧", lines(0))
+        Assert.StartsWith("孔番      試験深度", lines(1))
+        Assert.Equal("B-1    10.00～ 12.00    20.000   3.06×10-3     4.50      5.30   粘性土～砂質土", lines(3))
+        Assert.Equal("B-1    14.00～ 16.00    14.286   2.19×10-3     4.50      5.30   砂質土～礫混り土", lines(4))
+    End Sub
+
+    <Fact>
+    Sub CommentFile_JudgesEachInterval()
+        Dim list = ListWithTwoTests()
+        AnswerFileDialog(Dir & "Comment.txt")
+        list.BtnComment.PerformClick()
+        list.Close()
+
+        Dim lines() As String = File.ReadAllLines(Dir & "Comment.txt")
+        Assert.Equal({"・B-1", "　(深度10.00～12.00ｍ)",
+                      "　揚水量は20.00(l/min)と極めて多い。透水係数は3.06×10-3(cm/sec)で易透水性である。",
+                      "　平衡水位は4.50ｍ。回復水位は5.30ｍと極めて低い。",
+                      "　この区間は粘性土～砂質土に当たる。"}, lines.Take(5))
+        Assert.Equal("　平衡水位は4.50ｍ。回復水位は5.30ｍと高い。水頭は上位区間より低い。", lines(7))
+        Assert.StartsWith("Created by ", lines.Last())
+    End Sub
+
+    <Fact>
+    Sub ChoosingATestFile_FillsFolderAndBaseName()
+        Dim list As New FrmResultList()
+        list.Show()
+        list.CustomDataGridView3.Rows.Clear()
+        AnswerFileDialog(WriteFile(Dir, "ABC05.AQT", ""))
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(list.CustomDataGridView3, {New DataGridViewCellEventArgs(0, 0)})
+
+        ' The folder is joined with "\" and ends with it; MONO_IOMAP maps it for the file calls.
+        Assert.Equal(Dir.Replace("/", "\"), list.CustomDataGridView3.Rows(0).Cells(1).Value)
+        Assert.Equal("ABC", list.CustomDataGridView3.Rows(0).Cells(2).Value)
+        list.Dispose()
+    End Sub
 End Class

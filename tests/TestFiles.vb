@@ -15,4 +15,26 @@ Module TestFiles
         File.WriteAllLines(dir & name, lines)
         Return dir & name
     End Function
+
+    ''' <summary>
+    ''' Answers the next file dialog with a path: a timer ticks inside the dialog's modal loop,
+    ''' types the path into Mono's file-name box and presses the dialog's accept button.
+    ''' </summary>
+    Sub AnswerFileDialog(path As String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick,
+            Sub()
+                For Each f As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+                    If f.GetType().Name = "DialogForm" Then
+                        t.Stop()
+                        For Each c In f.Controls.OfType(Of System.Windows.Forms.ComboBox)()
+                            If c.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDown Then c.Text = path
+                        Next
+                        f.AcceptButton.PerformClick()
+                        Exit For
+                    End If
+                Next
+            End Sub
+        t.Start()
+    End Sub
 End Module
