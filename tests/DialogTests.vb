@@ -1,0 +1,56 @@
+Imports System.Windows.Forms
+
+Public Class DialogTests
+
+    Private ReadOnly Dir As String = NewFolder()
+
+    <Fact>
+    Sub StratumEditor_OpensEditsAndSavesAStratumFile()
+        DefDirTxt = Dir
+        TyujoName = WriteFile(Dir, "S.CLM", "11,""粘性土""", "15,""砂質土""", "20,""礫混り土""")
+        Dim edit As New FrmChisou()
+        edit.Show()
+        AnswerFileDialog(TyujoName)
+        edit.BtnOpen.PerformClick()
+        Assert.Equal(4, edit.CustomDGVChisou4.Rows.Count)
+        Assert.Equal("砂質土", edit.CustomDGVChisou4.Rows(1).Cells(1).Value)
+
+        edit.CustomDGVChisou4.Rows(1).Cells(0).Value = 16.5F
+        edit.BtnSave.PerformClick()
+        edit.Close()
+
+        Assert.Equal({"11,""粘性土""", "16.5,""砂質土""", "20,""礫混り土"""}, File.ReadAllLines(Dir & "S.CLM"))
+        ' The names used last come first in the editor's list.
+        Assert.Equal({"""礫混り土""", """砂質土""", """粘性土"""}, File.ReadAllLines(Dir & "GWCITEM.TXT").Take(3))
+    End Sub
+
+    <Fact>
+    Sub Options_MetresPerSecondGiveAHundredthOfK()
+        Dim main As New FrmAqtMain()
+        main.Show()
+        Dim opt As New FrmOption()
+        opt.Show()
+        opt.BtnKunit1.Checked = True
+        opt.CmbLineCol1.Text = "12 明るい赤"
+        opt.CmdBtnOK.PerformClick()
+        Assert.Equal({1S, 12S}, {flgKUnit, GCol(1)})
+
+        main.OpenTest(WriteFile(Dir, "K.AQT", """AQT002"",""""", """B"",10,12,5,4.5", "2,4,0,4",
+                                "0,"""","""",""""", """re"",""se"",""r"",""ve""", """""", "0,0", "105,2100",
+                                "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0"))
+        flgKUnit = 0
+        main.Close()
+        Assert.EndsWith("k = 3.06×10-5 m/sec", main.LblTest.Text)
+    End Sub
+
+    <Fact>
+    Sub Usage_ShowsTheTextBesideTheProgram()
+        Dim main As New FrmAqtMain()
+        main.Show()
+        Dim readme As New FrmReadme()
+        readme.Show()
+        Assert.StartsWith("簡易揚水試験　使用方法", readme.TxbHelpStr.Text)
+        readme.Close()
+        main.Close()
+    End Sub
+End Class
