@@ -63,15 +63,8 @@ Public Class FrmAqtMain
     End Sub
 
     ''' <summary>
-    ''' k as the text file writes it, e.g. "3.06×10-3 cm/sec", or a dash when it was not computed.
-    ''' </summary>
-    Private Function KTxt() As String
-        If NN99 = 999 Then Return "－"
-        Return K88 + "×10" + KEX + " " + txtKUnit(flgKUnit)
-    End Function
-
-    ''' <summary>
-    ''' Opens a test file; a file that cannot be read is reported and the window goes on.
+    ''' Opens a test file; a file that cannot be read is reported and the window goes on. k is
+    ''' shown as the text file writes it, or as a dash when it was not computed.
     ''' </summary>
     Friend Sub OpenTest(ByVal FName As String)
         OFName = FName
@@ -83,7 +76,7 @@ Public Class FrmAqtMain
             Exit Sub
         End Try
         LblTest.Text = "孔番：" + BorNoTxt + "　　試験深度：" + Dp1.ToString("0.00") + "～" + Dp2.ToString("0.00") + " (GL-m)" + vbCrLf +
-            "Q = " + Qtxt + " l/min　　k = " + KTxt()
+            "Q = " + Qtxt + " l/min　　k = " + If(NN99 = 999, "－", K88 + "×10" + KEX + " " + txtKUnit(flgKUnit))
     End Sub
 
     ''' <summary>
