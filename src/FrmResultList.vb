@@ -30,6 +30,7 @@ Partial Public Class FrmResultList
     Public Sub New()
         InitializeComponent()
         AddHandler Load, AddressOf FrmResultList_Load
+        FrmAqtMain.PreviewPrints(IchiranPreviewDialog1)
     End Sub
 
     ''' <summary>
@@ -40,7 +41,6 @@ Partial Public Class FrmResultList
         Dim ii As Integer
         Dim FileNo2 As Short
 
-        FrmAqtMain.PreviewPrints(IchiranPreviewDialog1)
         If Not File.Exists(DefDirTxt & "AQTLIST.DAT") Then Exit Sub
         FileNo2 = FreeFile()
         FileOpen(FileNo2, DefDirTxt & "AQTLIST.DAT", OpenMode.Input)
