@@ -112,6 +112,13 @@ Public Class FrmAqtMain
     Private Sub BtnDSPrint_Click(sender As Object, e As EventArgs) Handles BtnDSPrint.Click
         flgCont = 0
         pageCount = 1
+        ShowDSPreview()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the data-sheet preview at 90% of the screen height with the A4 side ratio.
+    ''' </summary>
+    Friend Sub ShowDSPreview()
         DSPreviewDialog1.Height = Screen.PrimaryScreen.Bounds.Height * 0.9
         DSPreviewDialog1.Width = DSPreviewDialog1.Height * 0.7070707070707071
         DSPreviewDialog1.StartPosition = FormStartPosition.CenterScreen

@@ -698,10 +698,7 @@ Partial Public Class FrmResultList
 
         If ChkPreView.Checked = True Then
 
-            FrmAqtMain.DSPreviewDialog1.Height = Screen.PrimaryScreen.Bounds.Height * 0.9
-            FrmAqtMain.DSPreviewDialog1.Width = FrmAqtMain.DSPreviewDialog1.Height * 0.7070707070707071
-            FrmAqtMain.DSPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
-            FrmAqtMain.DSPreviewDialog1.ShowDialog()
+            FrmAqtMain.ShowDSPreview()
         Else
             FrmAqtMain.PrintDataSheet1.Print()
         End If
