@@ -4,19 +4,10 @@ Public Class DataSheetTests
 
     Private ReadOnly Dir As String = NewFolder()
 
-    ''' <summary>
-    ''' The hand-made test of AqtModuleTests (k = 3.06E-3 cm/sec) with one excluded point.
-    ''' </summary>
-    Private Function WriteTest(name As String, bor As String) As String
-        Return WriteFile(Dir, name, """AQT002"",""調査""", """" & bor & """,10,12,5,4.5", "2,5,0,4",
-                         "0,"""","""",""""", """re"",""se"",""r"",""ve""", """記事""", "0,0", "105,2100",
-                         "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0", "210,5,1")
-    End Function
-
     <Fact>
     Sub ContinuousPrint_FromTheList_GivesOneSheetPerNumberedFile()
-        WriteTest("BOR00.AQT", "B-1")
-        WriteTest("BOR01.AQT", "B-2")
+        WriteHandMadeTest(Dir, "BOR00.AQT", "B-1")
+        WriteHandMadeTest(Dir, "BOR01.AQT", "B-2")
         Dim main As FrmAqtMain = Global.WindowsAppTest1.My.MyProject.Forms.FrmAqtMain
         main.Show()
         DefDirTxt = Dir
@@ -41,7 +32,7 @@ Public Class DataSheetTests
     Sub OpenTest_ShowsTheTestAndItsCoefficient()
         Dim main As New FrmAqtMain()
         main.Show()
-        main.OpenTest(WriteTest("O.AQT", "B-7"))
+        main.OpenTest(WriteHandMadeTest(Dir, "O.AQT", "B-7"))
         Assert.Equal("孔番：B-7　　試験深度：10.00～12.00 (GL-m)" & vbCrLf & "Q = 20.00 l/min　　k = 3.06×10-3 cm/sec",
                      main.LblTest.Text)
         main.Close()

@@ -35,9 +35,7 @@ Public Class DialogTests
         opt.CmdBtnOK.PerformClick()
         Assert.Equal({1S, 12S}, {flgKUnit, GCol(1)})
 
-        main.OpenTest(WriteFile(Dir, "K.AQT", """AQT002"",""""", """B"",10,12,5,4.5", "2,4,0,4",
-                                "0,"""","""",""""", """re"",""se"",""r"",""ve""", """""", "0,0", "105,2100",
-                                "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0"))
+        main.OpenTest(WriteHandMadeTest(Dir, "K.AQT", "B"))
         flgKUnit = 0
         main.Close()
         Assert.EndsWith("k = 3.06×10-5 m/sec", main.LblTest.Text)

@@ -17,6 +17,15 @@ Module TestFiles
     End Function
 
     ''' <summary>
+    ''' The hand-made test of AqtModuleTests (k = 3.06E-3 cm/sec) with one excluded point.
+    ''' </summary>
+    Function WriteHandMadeTest(dir As String, name As String, bor As String) As String
+        Return WriteFile(dir, name, """AQT002"",""調査""", """" & bor & """,10,12,5,4.5", "2,5,0,4",
+                         "0,"""","""",""""", """re"",""se"",""r"",""ve""", """記事""", "0,0", "105,2100",
+                         "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0", "210,5,1")
+    End Function
+
+    ''' <summary>
     ''' Answers the next file dialog with a path: a timer ticks inside the dialog's modal loop,
     ''' types the path into Mono's file-name box and presses the dialog's accept button.
     ''' </summary>
