@@ -135,7 +135,7 @@ Partial Class FrmAqtMain
         '
         'AqtOpenDialog
         '
-        Me.AqtOpenDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt|すべてのファイル (*.*)|*.*"
+        Me.AqtOpenDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt;*.AQT|すべてのファイル (*.*)|*.*"
         '
         'AqtSaveDialog
         '

@@ -215,7 +215,7 @@ Partial Class FrmResultList
         '
         'AqtOpenDialog
         '
-        Me.AqtOpenDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt|すべてのファイル (*.*)|*.*"
+        Me.AqtOpenDialog.Filter = "揚水試験ファイル (*.aqt)|*.aqt;*.AQT|すべてのファイル (*.*)|*.*"
         '
         'ClmOpenDialog
         '
