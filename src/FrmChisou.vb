@@ -298,15 +298,17 @@ Public Class FrmChisou
 
                     Next
 
-                    ' The cell value must be in Items before it is assigned below, or the grid
-                    ' raises DataError. The rebuild adds typed names first.
-                    col.Items.Clear()
+                    ' The rebuild adds typed names first. It runs once the edit has ended: under
+                    ' Mono a change of Items while a typed name is being edited throws.
+                    dgv.BeginInvoke(Sub()
+                                        col.Items.Clear()
 
-                    For i = 0 To 19
-                        If Not ItemTxt(i) = "" Then
-                            col.Items.Add(ItemTxt(i))
-                        End If
-                    Next
+                                        For i = 0 To 19
+                                            If Not ItemTxt(i) = "" Then
+                                                col.Items.Add(ItemTxt(i))
+                                            End If
+                                        Next
+                                    End Sub)
 
                 End If
 

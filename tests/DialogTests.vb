@@ -25,6 +25,27 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Sub StratumEditor_ATypedNewNameJoinsTheListWhenTheEditEnds()
+        DefDirTxt = Dir
+        Dim edit As New FrmChisou()
+        edit.Show()
+        Dim grid = edit.CustomDGVChisou4
+        grid.CurrentCell = grid.Rows(0).Cells(1)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "シルト"
+        ' A message box of the editor's Catch is closed, so that the fault fails the test.
+        Dim t As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(f) f.Close())
+        Assert.True(grid.EndEdit())
+        Application.DoEvents()
+        t.Dispose()
+
+        Assert.Equal("シルト", grid.Rows(0).Cells(1).Value)
+        Assert.Equal("シルト", CType(grid.Columns(1), DataGridViewComboBoxColumn).Items(0))
+        edit.Close()
+    End Sub
+
+    <Fact>
     Sub Options_MetresPerSecondGiveAHundredthOfK()
         Dim main As New FrmAqtMain()
         main.Show()
