@@ -30,7 +30,10 @@ Public Class FrmAqtMain
     ''' Under Mono the preview's print button (the first of its ToolBar) only logs a line, and the
     ''' preview leaves its PreviewPrintController on the document. This makes the button print and
     ''' gives the document a printer's controller again when the preview closes, as Windows does;
-    ''' there the dialog has no ToolBar.
+    ''' there the dialog has no ToolBar. Mono's PrintDialog, on OK, wraps the document's controller
+    ''' in a PrintControllerWithStatusDialog, and Mono's preview control sets its own controller
+    ''' only when the document has no such wrapper; so the document gets a printer's controller
+    ''' when the preview loads, too, or the next preview would print.
     ''' </summary>
     Friend Shared Sub PreviewPrints(ByVal dlg As PrintPreviewDialog)
         For Each c As Control In dlg.Controls
@@ -42,6 +45,7 @@ Public Class FrmAqtMain
                             dlg.Document.Print()
                         End If
                     End Sub
+                AddHandler dlg.Load, Sub() dlg.Document.PrintController = New StandardPrintController()
                 AddHandler dlg.FormClosed, Sub() dlg.Document.PrintController = New StandardPrintController()
             End If
         Next

@@ -104,6 +104,35 @@ Public Class ResultListTests
     End Sub
 
     <Fact>
+    Sub ListPreview_AfterThePrinterSetupsOK_IsAPreviewAgain()
+        Dim list = ListWithTwoTests()
+        Dim previews As New List(Of Boolean)
+        AddHandler list.PrintIchiranhyo.PrintPage, Sub() previews.Add(list.PrintIchiranhyo.PrintController.IsPreview)
+        ' Closes a message box, or else the shown preview, as a user would.
+        Dim messages As Integer = 0
+        Dim t As New Timer With {.Interval = 500, .Enabled = True}
+        AddHandler t.Tick,
+            Sub()
+                Dim box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                If box IsNot Nothing Then
+                    messages += 1
+                    box.Close()
+                ElseIf list.IchiranPreviewDialog1.Visible Then
+                    list.IchiranPreviewDialog1.Close()
+                End If
+            End Sub
+        list.BtnPrint.PerformClick()
+        ' The print dialog's OK wraps the document's controller, as Mono's does.
+        AnswerFileDialog("")
+        list.BtnPSetup.PerformClick()
+        t.Dispose()
+        list.Close()
+
+        Assert.Equal({True, True}, previews)
+        Assert.Equal(0, messages)
+    End Sub
+
+    <Fact>
     Sub ChoosingATestFile_FillsFolderAndBaseName()
         Dim list As New FrmResultList()
         list.Show()
