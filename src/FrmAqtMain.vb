@@ -315,20 +315,26 @@ Public Class FrmAqtMain
         If NN99 <> 999 Then
             g.SetClip(New RectangleF(cx(5) * Scale1, cy(5) * Scale2, (cx(6) - cx(5)) * Scale1, (cy(6) - cy(5)) * Scale2))
             g.DrawLine(cpen8, cx(5) * Scale1, GY(BMAX0) * Scale2, cx(6) * Scale1, GY(BMAX0 + BMAX1 * nDec) * Scale2)
-            g.ResetClip()
-            ' ΔS' is the change of the line over one log cycle, drawn on the first decade where the
-            ' line stays inside the graph.
+            ' ΔS' is the change of the line over one log cycle, drawn on the first decade whose
+            ' starting point on the line lies inside the graph, clipped as the line is. Its value
+            ' stands beside the middle of the part of the vertical segment that is drawn; on the
+            ' graph's right edge it stands on the left, so that it stays on the page.
             For i = 0 To nDec - 1
                 V1 = BMAX0 + BMAX1 * i
                 V2 = V1 + BMAX1
-                If Math.Min(V1, V2) >= 0 And Math.Max(V1, V2) <= YTop Then
+                If V1 >= 0 And V1 <= YTop Then
                     g.DrawLine(cpen9, GX(10 ^ i) * Scale1, GY(V1) * Scale2, GX(10 ^ (i + 1)) * Scale1, GY(V1) * Scale2)
                     g.DrawLine(cpen9, GX(10 ^ (i + 1)) * Scale1, GY(V1) * Scale2, GX(10 ^ (i + 1)) * Scale1, GY(V2) * Scale2)
+                    g.ResetClip()
+                    V2 = Math.Min(Math.Max(V2, 0), YTop)
                     Ntxt = "ΔS'=" + Math.Abs(BMAX1).ToString("0.00") + "cm"
-                    g.DrawString(Ntxt, fnt4, Brushes.Black, (GX(10 ^ (i + 1)) + 1.5F) * Scale1, GY((V1 + V2) / 2) * Scale2 - g.MeasureString(Ntxt, fnt4).Height / 2)
+                    XX = (GX(10 ^ (i + 1)) + 1.5F) * Scale1
+                    If i = nDec - 1 Then XX = (GX(10 ^ (i + 1)) - 1.5F) * Scale1 - g.MeasureString(Ntxt, fnt4).Width
+                    g.DrawString(Ntxt, fnt4, Brushes.Black, XX, GY((V1 + V2) / 2) * Scale2 - g.MeasureString(Ntxt, fnt4).Height / 2)
                     Exit For
                 End If
             Next
+            g.ResetClip()
         End If
 
         '------------------------ 記事

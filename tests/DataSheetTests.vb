@@ -38,6 +38,31 @@ Public Class DataSheetTests
         main.Close()
     End Sub
 
+    ''' <summary>
+    ''' Drawdowns of 100 * log10(t/t') - 45 cm at t/t' = 16, 8, 4: the fitted line runs from below
+    ''' the graph (0 to 80 cm) at t/t' = 1 to above it at 100, so ΔS' stands on the second decade,
+    ''' from 55 cm at t/t' = 10. At t/t' = 15 its horizontal segment lies 30 + 133 - 95 * 55 / 80 mm
+    ''' from the page's top and 25 + 15 + 75 * log10(15) mm from its left, between grid lines.
+    ''' A preview page has 100 pixels an inch.
+    ''' </summary>
+    <Fact>
+    Sub DataSheet_ShowsDeltaSWhereTheLineLeavesTheGraph()
+        Dim main As New FrmAqtMain()
+        main.Show()
+        main.OpenTest(WriteFile(Dir, "D.AQT", """AQT002"",""""", """B"",10,12,5,4.5", "2,3,0,3", "0,"""","""",""""",
+                                """re"",""se"",""r"",""ve""", """""", "0,0", "105,2100", "7,5.7541,0", "15,5.4531,0", "35,5.1521,0"))
+        Dim preview As New PreviewPrintController()
+        main.PrintDataSheet1.PrintController = preview
+        flgCont = 0
+        main.PrintDataSheet1.Print()
+        main.Close()
+
+        Dim page As Drawing.Bitmap = preview.GetPreviewPageInfo()(0).Image
+        Dim x As Integer = (40 + 75 * Math.Log10(15)) / 25.4 * 100
+        Dim y As Integer = (30 + 133 - 95 * 55 / 80) / 25.4 * 100
+        Assert.Contains({-1, 0, 1}, Function(d) page.GetPixel(x, y + d).GetBrightness() < 0.5)
+    End Sub
+
     <Fact>
     Sub OpenAndSave_TurnsAnAQTM01FileIntoAQT002WithTheSameReadings()
         Dim main As New FrmAqtMain()
