@@ -27,7 +27,8 @@ Module TestFiles
 
     ''' <summary>
     ''' Answers the next file dialog with a path: a timer ticks inside the dialog's modal loop,
-    ''' types the path into Mono's file-name box and presses the dialog's accept button.
+    ''' types the path into Mono's file-name box and presses the dialog's accept button. The print
+    ''' dialog is the same kind of form, without such a box, so this presses its OK as well.
     ''' </summary>
     Sub AnswerFileDialog(path As String)
         Dim t As New System.Windows.Forms.Timer With {.Interval = 200}
