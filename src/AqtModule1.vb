@@ -283,7 +283,8 @@ Module AqtModule1
             Next i
 
             ' E.g. 10 used points and NN99 = 4 give offsets 0..6, covering points 1-4 through
-            ' 7-10. With fewer used points than NN99 no window runs and BMAX1 stays 0.
+            ' 7-10. With fewer used points than NN99 no window runs, BMAX1 stays 0 and the
+            ' calculation fails below.
             N99p = CType(DumN - NN99, Integer)
             For Maru = 0 To N99p
                 GX = 0
@@ -328,6 +329,7 @@ Module AqtModule1
             TD99 = (Dp2 - Dp1) * 100 'cm
 
             ' flgKUnit must be 0 to 5 to index valKUnit.
+            If BMAX1 = 0 Then Throw New DivideByZeroException()
             K999 = CType((2.3 * TT0 * CType(valKUnit(flgKUnit), Double)) / (12.56636 * TD99 * Math.Abs(BMAX1)), Single)
 
             ' Int rounds toward minus infinity, so K999 = 3.2E-5 gives log10 about -4.49, EX = -5,
@@ -398,6 +400,8 @@ Module AqtModule1
         Dim GG() As String
         Dim FNum, j As Integer
 
+        ' Only AQT002 holds the exclusions, so the other layouts use every point.
+        Array.Clear(IntNoUse, 0, IntNoUse.Length)
         FNum = FreeFile()
         FileOpen(FNum, OFName, OpenMode.Input)
         Input(FNum, FileVer)
@@ -440,7 +444,7 @@ Module AqtModule1
                     Input(FNum, IntNoUse(j))
                 Next
 
-            ' Same as AQT002 without the IntNoUse column; IntNoUse keeps whatever it held before.
+            ' Same as AQT002 without the IntNoUse column.
             Case "AQT001"
                 Input(FNum, Chosamei)
                 Input(FNum, BorNoTxt)

@@ -22,6 +22,8 @@ Public Class AqtModuleTests
 
     <Fact>
     Sub ReadFile_AQT001_HasNoExclusionColumn()
+        ' An exclusion of an earlier AQT002 file does not carry over.
+        IntNoUse(1) = 1
         ReadFile(WriteFile(Dir, "B.AQT",
             """AQT001"",""調査B""", """B-2"",1,2,3,4", "2,2,1,4", "1,""1.00"",""2.00"",""-4""",
             """re"",""se"",""r"",""ve""", """""", "0,0", "10,10", "5,3.5", "20,3.1"))
@@ -30,6 +32,7 @@ Public Class AqtModuleTests
         Assert.Equal({1, 2}, {N1, N2})
         Assert.Equal({1, 1}, {test, Keisan})
         Assert.Equal({5.0F, 3.5F, 20.0F, 3.1F}, {wt2(1), wwl2(1), wt2(2), wwl2(2)})
+        Assert.Equal(0S, IntNoUse(1))
     End Sub
 
     <Fact>
@@ -144,11 +147,31 @@ Public Class AqtModuleTests
         CalcOnly()
         tousuikeisu()
         Assert.NotEqual("3.06", K88)
+
+        ' Fewer used points than the window fit no line, so the calculation fails and says so.
+        IntNoUse(1) = 1
+        IntNoUse(2) = 1
+        N2 = 4
+        Dim messages As Integer = 0
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 300, .Enabled = True}
+        AddHandler t.Tick,
+            Sub()
+                For Each f In System.Windows.Forms.Application.OpenForms.OfType(Of System.Windows.Forms.Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
+                    messages += 1
+                    f.Close()
+                Next
+            End Sub
+        CalcOnly()
+        tousuikeisu()
+        t.Dispose()
+        Assert.Equal({999.0F, 999.0F, 1.0F}, {NN99, CSng(TousuiErr), CSng(messages)})
     End Sub
 
     <Fact>
     Sub SaveFile_ThenReadFile_GivesTheSameTest()
         SetHandMadeTest()
+        ' Three used points, so a window of three.
+        NN99 = 3
         IntNoUse(2) = 1
         Chosamei = "調査S"
         BorNoTxt = "B-6"
