@@ -482,10 +482,9 @@ Public Class FrmChisou
                 Peace = TyujoName.Split(".")
                 ClmExt = Peace(UBound(Peace))
 
-                ' Any other extension is cut at the first dot, for example bore1.txt becomes
-                ' bore1.CLM.
+                ' Any other extension is replaced, for example bore1.txt becomes bore1.CLM.
                 If Not ClmExt.ToUpper = "CLM" Then
-                    TyujoName = Peace(0) & ".CLM"
+                    TyujoName = IO.Path.ChangeExtension(TyujoName, ".CLM")
                 End If
                 ClmSave()
 

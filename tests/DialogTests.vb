@@ -22,6 +22,15 @@ Public Class DialogTests
         Assert.Equal({"11,""粘性土""", "16.5,""砂質土""", "20,""礫混り土"""}, File.ReadAllLines(Dir & "S.CLM"))
         ' The names used last come first in the editor's list.
         Assert.Equal({"""礫混り土""", """砂質土""", """粘性土"""}, File.ReadAllLines(Dir & "GWCITEM.TXT").Take(3))
+
+        ' Another extension becomes CLM, in the chosen folder, whose name holds a dot.
+        Assert.Contains(".", Path.GetFileName(Dir.TrimEnd(Path.DirectorySeparatorChar)))
+        edit = New FrmChisou()
+        edit.Show()
+        AnswerFileDialog(Dir & "new.txt")
+        edit.BtnSaveAs.PerformClick()
+        edit.Close()
+        Assert.True(File.Exists(Dir & "new.CLM"))
     End Sub
 
     <Fact>
