@@ -59,12 +59,11 @@ Public Class FrmOption
             flgKUnit = 0
         End If
 
-        ' Text goes back through implicit conversion; a Leave handler has already reformatted a
-        ' non-empty box.
-        PLWid2(1) = TxBLineWid1.Text
-        PLWid2(2) = TxBLineWid2.Text
-        PLWid2(3) = TxBLineWid3.Text
-        PLWid2(4) = TxBLineWid4.Text
+        ' Val reads an empty box as 0; a Leave handler has already reformatted a non-empty box.
+        PLWid2(1) = Val(TxBLineWid1.Text)
+        PLWid2(2) = Val(TxBLineWid2.Text)
+        PLWid2(3) = Val(TxBLineWid3.Text)
+        PLWid2(4) = Val(TxBLineWid4.Text)
 
         ' Takes the leading number: "12 明るい赤" gives "12", while "4 赤" gives "4 " with a trailing
         ' space.
@@ -92,9 +91,10 @@ Public Class FrmOption
     End Sub
 
     Private Sub TxBLineWid1_Leave(sender As Object, e As EventArgs) Handles TxBLineWid1.Leave
-        ' An empty box is left as is; otherwise "0.3" becomes "0.30".
+        ' An empty box is left as is; otherwise "0.3" becomes "0.30", and text without a leading
+        ' number "0.00".
         If TxBLineWid1.Text = "" Then Exit Sub
-        Nvalue = Convert.ToSingle(TxBLineWid1.Text)
+        Nvalue = Val(TxBLineWid1.Text)
         TxBLineWid1.Text = Format(Nvalue, "0.00")
     End Sub
     Private Sub TxBLineWid2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxBLineWid2.KeyPress
@@ -106,7 +106,7 @@ Public Class FrmOption
 
     Private Sub TxBLineWid2_Leave(sender As Object, e As EventArgs) Handles TxBLineWid2.Leave
         If TxBLineWid2.Text = "" Then Exit Sub
-        Nvalue = Convert.ToSingle(TxBLineWid2.Text)
+        Nvalue = Val(TxBLineWid2.Text)
         TxBLineWid2.Text = Format(Nvalue, "0.00")
     End Sub
 
@@ -119,7 +119,7 @@ Public Class FrmOption
 
     Private Sub TxBLineWid3_Leave(sender As Object, e As EventArgs) Handles TxBLineWid3.Leave
         If TxBLineWid3.Text = "" Then Exit Sub
-        Nvalue = Convert.ToSingle(TxBLineWid3.Text)
+        Nvalue = Val(TxBLineWid3.Text)
         TxBLineWid3.Text = Format(Nvalue, "0.00")
     End Sub
 
@@ -132,7 +132,7 @@ Public Class FrmOption
 
     Private Sub TxBLineWid4_Leave(sender As Object, e As EventArgs) Handles TxBLineWid4.Leave
         If TxBLineWid4.Text = "" Then Exit Sub
-        Nvalue = Convert.ToSingle(TxBLineWid4.Text)
+        Nvalue = Val(TxBLineWid4.Text)
         TxBLineWid4.Text = Format(Nvalue, "0.00")
     End Sub
 

@@ -62,8 +62,15 @@ Public Class DialogTests
         opt.Show()
         opt.BtnKunit1.Checked = True
         opt.CmbLineCol1.Text = "12 明るい赤"
+        ' A width box left empty, or with text that is no number, gives width 0.
+        opt.TxBLineWid1.Text = ""
+        opt.TxBLineWid2.Focus()
+        opt.TxBLineWid2.Text = "abc"
+        opt.TxBLineWid3.Focus()
+        Assert.Equal("0.00", opt.TxBLineWid2.Text)
         opt.CmdBtnOK.PerformClick()
         Assert.Equal({1S, 12S}, {flgKUnit, GCol(1)})
+        Assert.Equal({0.0F, 0.0F}, {PLWid2(1), PLWid2(2)})
 
         main.OpenTest(WriteHandMadeTest(Dir, "K.AQT", "B"))
         flgKUnit = 0
