@@ -362,6 +362,7 @@ Partial Public Class FrmResultList
             ' size even if the text still overflows.
             DumN = 10
             Do
+                fnt10.Dispose()
                 fnt10 = New Font("ＭＳ ゴシック", DumN)
                 If g.MeasureString(Ntxt, fnt10).Width <= 47 * Scale1 Then
                     Exit Do
@@ -605,7 +606,7 @@ Partial Public Class FrmResultList
                         Else
                             PrintLine(FileNo, Space(MaxLen) + "       (GL-m)   　(l/min/m)　 k(" + txtKUnit(flgKUnit) + ")   (GL-m)    (GL-m)")
                         End If
-                        For j = 0 To DataKazu
+                        For j = 0 To DataKazu - 1
 
                             ' Pads every borehole number to the longest, MaxLen, so the later
                             ' columns line up.
@@ -920,7 +921,8 @@ Partial Public Class FrmResultList
                 End If
 
                 ' A file that fails to read jumps to OutofGridWin, adding no row and leaving gyo
-                ' unchanged.
+                ' unchanged; there On Error GoTo -1 ends the handling, so a later file's error is
+                ' caught too.
                 On Error GoTo OutofGridWin
                 Call ReadFile(OFName)
                 On Error GoTo 0
@@ -992,6 +994,7 @@ Partial Public Class FrmResultList
                 End If
                 gyo += 1
 OutofGridWin:
+                On Error GoTo -1
                 Label2.Text = " 印刷待機中"
             Next
         Next
@@ -1067,6 +1070,7 @@ OutofGridWin:
                 FilNum(4) = 3
             End If
             If Math.Abs(Dum6(3, j)) = 0 Then
+                FilNum(3) = 2
                 If Dum6(3, j) < 0 Then
                     FilNum(4) = 5
                 Else
@@ -1078,6 +1082,7 @@ OutofGridWin:
             ' 透水係数
             If Dum6(4, j) = 0 Then
                 FilNum(2) = 2
+                FilNum(3) = 1
                 totalCmt(j) = totalCmt(j) + CmtTxt3(3, 1, 1) + CmtTxt3(3, FilNum(2), 2)
                 If Math.Abs(Dum6(3, j)) < 1 Then
                     FilNum(4) = 2

@@ -90,6 +90,11 @@ Public Class ResultListTests
     <Fact>
     Sub CommentFile_JudgesEachInterval()
         Dim list = ListWithTwoTests()
+        ' A third interval whose k was not computed, with 2 l/min, and two files that fail to read.
+        WriteFile(Dir, "BOR02.AQT", """AQT002"",""調査""", """B-1"",18,20,5,4.5", "2,4,0,999", "0,"""","""",""""",
+                  """re"",""se"",""r"",""ve""", """""", "0,0", "105,210", "7,6.2,0", "15,5.9,0", "35,5.6,0", "105,5.3,0")
+        WriteFile(Dir, "BOR03.AQT", """AQT002"",""x""")
+        WriteFile(Dir, "BOR04.AQT", """AQT002"",""x""")
         AnswerFileDialog(Dir & "Comment.txt")
         list.BtnComment.PerformClick()
         list.Close()
@@ -100,6 +105,7 @@ Public Class ResultListTests
                       "　平衡水位は4.50ｍ。回復水位は5.30ｍと極めて低い。",
                       "　この区間は粘性土～砂質土に当たる。"}, lines.Take(5))
         Assert.Equal("　平衡水位は4.50ｍ。回復水位は5.30ｍと高い。水頭は上位区間より低い。", lines(7))
+        Assert.Equal("　揚水量は2.00(l/min)と多い。透水係数は計算不能でかなり易透水性である。", lines(10))
         Assert.StartsWith("Created by ", lines.Last())
     End Sub
 
