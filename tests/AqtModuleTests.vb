@@ -154,13 +154,7 @@ Public Class AqtModuleTests
         N2 = 4
         Dim messages As Integer = 0
         Dim t As New System.Windows.Forms.Timer With {.Interval = 300, .Enabled = True}
-        AddHandler t.Tick,
-            Sub()
-                For Each f In System.Windows.Forms.Application.OpenForms.OfType(Of System.Windows.Forms.Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-                    messages += 1
-                    f.Close()
-                Next
-            End Sub
+        AddHandler t.Tick, Sub() messages += CloseMessageBoxes()
         CalcOnly()
         tousuikeisu()
         t.Dispose()

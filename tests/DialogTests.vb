@@ -44,7 +44,7 @@ Public Class DialogTests
         grid.EditingControl.Text = "シルト"
         ' A message box of the editor's Catch is closed, so that the fault fails the test.
         Dim t As New Timer With {.Interval = 500, .Enabled = True}
-        AddHandler t.Tick, Sub() Application.OpenForms.OfType(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(f) f.Close())
+        AddHandler t.Tick, Sub() CloseMessageBoxes()
         Assert.True(grid.EndEdit())
         Application.DoEvents()
         t.Dispose()

@@ -119,11 +119,9 @@ Public Class ResultListTests
         Dim t As New Timer With {.Interval = 500, .Enabled = True}
         AddHandler t.Tick,
             Sub()
-                Dim box = Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                If box IsNot Nothing Then
-                    messages += 1
-                    box.Close()
-                ElseIf list.IchiranPreviewDialog1.Visible Then
+                Dim closed As Integer = CloseMessageBoxes()
+                messages += closed
+                If closed = 0 AndAlso list.IchiranPreviewDialog1.Visible Then
                     list.IchiranPreviewDialog1.Close()
                 End If
             End Sub

@@ -26,6 +26,17 @@ Module TestFiles
     End Function
 
     ''' <summary>
+    ''' Closes the open message boxes, as a user would, and returns how many there were. A timer
+    ''' calls it inside the modal loop of a box.
+    ''' </summary>
+    Function CloseMessageBoxes() As Integer
+        Dim boxes = System.Windows.Forms.Application.OpenForms.OfType(Of System.Windows.Forms.Form).
+            Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+        boxes.ForEach(Sub(f) f.Close())
+        Return boxes.Count
+    End Function
+
+    ''' <summary>
     ''' Answers the next file dialog with a path: a timer ticks inside the dialog's modal loop,
     ''' types the path into Mono's file-name box and presses the dialog's accept button. The print
     ''' dialog is the same kind of form, without such a box, so this presses its OK as well.
