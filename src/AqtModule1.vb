@@ -102,7 +102,7 @@ Module AqtModule1
     Public DefDirTxt$ '設定データ記憶用フォルダー
     Public ans As DialogResult
     Public MaxPage As Integer
-    Public Peace() As String
+    Public Pieces() As String
     Public A4Lck As Short
 
     Public ProgOwner$
@@ -260,7 +260,7 @@ Module AqtModule1
         Dim GX1(100), GY1(100) As Single
         Dim N99p As Integer
         Dim jj As Single
-        Dim Maru As Single
+        Dim WinOfs As Single
 
         If NN99 <= 1 Then NN99 = 4
 
@@ -286,14 +286,14 @@ Module AqtModule1
             ' 7-10. With fewer used points than NN99 no window runs, BMAX1 stays 0 and the
             ' calculation fails below.
             N99p = CType(DumN - NN99, Integer)
-            For Maru = 0 To N99p
+            For WinOfs = 0 To N99p
                 GX = 0
                 GY = 0
                 SXX = 0
                 SYY = 0
                 SXY = 0
                 For jj = 1 To NN99
-                    i = CType(Maru + jj, Integer)
+                    i = CType(WinOfs + jj, Integer)
 
                     GX1(i) = Math.Log(T4(i)) / Math.Log(10)
                     GY1(i) = SR1(i) * 100
@@ -320,7 +320,7 @@ Module AqtModule1
                     BMAX0 = AMAX '最大傾きを示す回帰直線の切片
                 End If
 
-            Next Maru
+            Next WinOfs
 
             ' E.g. SMQ = 600 and qt1(N1) = 10 give TT0 = 600*1000/600 = 1000 and Qtxt "60.00".
             TT0 = SMQ * 1000 / (qt1(N1) * 60) '平均透水流量 l/min

@@ -165,8 +165,8 @@ Public Class FrmAqtMain
         Dim i, jj, nDec, nBlk, nRow As Integer
         Dim Scale1 As Single
         Dim Scale2 As Single
-        Dim hMagin As Single
-        Dim vMagin As Single
+        Dim hMargin As Single
+        Dim vMargin As Single
         Dim TMax, YTop, YStep, DumN, V1, V2, XX As Single
         Dim MarkFlg As Boolean
         Dim g As Graphics = e.Graphics
@@ -187,10 +187,10 @@ Public Class FrmAqtMain
         cx0 = 25
 
         '   ハードウェアーによる印刷余白
-        hMagin = PrintDataSheet1.DefaultPageSettings.HardMarginX
-        vMagin = PrintDataSheet1.DefaultPageSettings.HardMarginY
+        hMargin = PrintDataSheet1.DefaultPageSettings.HardMarginX
+        vMargin = PrintDataSheet1.DefaultPageSettings.HardMarginY
         If PrintDataSheet1.PrintController.IsPreview = False Then
-            g.TranslateTransform((cx0 * Scale1) - hMagin, (cy0 * Scale2) - vMagin)
+            g.TranslateTransform((cx0 * Scale1) - hMargin, (cy0 * Scale2) - vMargin)
         Else
             g.TranslateTransform((cx0 * Scale1), (cy0 * Scale2))
         End If

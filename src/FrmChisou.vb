@@ -478,9 +478,9 @@ Public Class FrmChisou
 
                 TyujoName = .FileName
 
-                Peace = Nothing
-                Peace = TyujoName.Split(".")
-                ClmExt = Peace(UBound(Peace))
+                Pieces = Nothing
+                Pieces = TyujoName.Split(".")
+                ClmExt = Pieces(UBound(Pieces))
 
                 ' Any other extension is replaced, for example bore1.txt becomes bore1.CLM.
                 If Not ClmExt.ToUpper = "CLM" Then

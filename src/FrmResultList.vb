@@ -81,15 +81,15 @@ Partial Public Class FrmResultList
                     Dres = .ShowDialog()
                     If Dres = Windows.Forms.DialogResult.OK Then
                         OFName = .FileName
-                        Peace = Split(.FileName, IO.Path.DirectorySeparatorChar) 'ディレクトリ名を区切り文字で分割
+                        Pieces = Split(.FileName, IO.Path.DirectorySeparatorChar) 'ディレクトリ名を区切り文字で分割
 
                         ' Drops the last 6 characters, the two-digit serial and ".aqt", keeping
                         ' the base name. For example, "ABC05.aqt" gives "ABC".
-                        CntName(indnum) = Peace(UBound(Peace)).Substring(0, Len(Peace(UBound(Peace))) - 6) '   ファイル名
+                        CntName(indnum) = Pieces(UBound(Pieces)).Substring(0, Len(Pieces(UBound(Pieces))) - 6) '   ファイル名
                         ' Rejoins every part except the file name to rebuild the folder.
-                        CntPath(indnum) = Peace(0)
-                        For jj = 1 To UBound(Peace) - 1
-                            CntPath(indnum) = CntPath(indnum) + "\" + Peace(jj)
+                        CntPath(indnum) = Pieces(0)
+                        For jj = 1 To UBound(Pieces) - 1
+                            CntPath(indnum) = CntPath(indnum) + "\" + Pieces(jj)
                         Next
 
 
@@ -168,8 +168,8 @@ Partial Public Class FrmResultList
         Dim Scale1 As Single
         Dim Scale2 As Single
         Dim DumN As Single
-        Dim hMagin As Single
-        Dim vMagin As Single
+        Dim hMargin As Single
+        Dim vMargin As Single
         Dim g As Graphics = e.Graphics
         Dim fnt1 As New Font("ＭＳ 明朝", 20)
         Dim fnt2 As New Font("ＭＳ ゴシック", 7)
@@ -204,14 +204,14 @@ Partial Public Class FrmResultList
         End If
 
         '   ハードウェアーによる印刷余白
-        hMagin = PrintIchiranhyo.DefaultPageSettings.HardMarginX 'プリンタのﾊｰﾄﾞｳｪｱによる余白(ユーザー座標系単位)
-        vMagin = PrintIchiranhyo.DefaultPageSettings.HardMarginY 'プリンタのﾊｰﾄﾞｳｪｱによる余白(ユーザー座標系単位)
+        hMargin = PrintIchiranhyo.DefaultPageSettings.HardMarginX 'プリンタのﾊｰﾄﾞｳｪｱによる余白(ユーザー座標系単位)
+        vMargin = PrintIchiranhyo.DefaultPageSettings.HardMarginY 'プリンタのﾊｰﾄﾞｳｪｱによる余白(ユーザー座標系単位)
 
         If PrintIchiranhyo.PrintController.IsPreview = False Then
             ' On a printer the Graphics origin is the printable-area corner, so the hard margin is
             ' subtracted to put the table 25 mm from the left and 30 mm from the top of the sheet.
             ' The preview origin is the paper corner and needs no correction.
-            g.TranslateTransform((cx0 * Scale1) - hMagin, (cy0 * Scale2) - vMagin)
+            g.TranslateTransform((cx0 * Scale1) - hMargin, (cy0 * Scale2) - vMargin)
         Else
             g.TranslateTransform((cx0 * Scale1), (cy0 * Scale2))
         End If
@@ -626,7 +626,7 @@ Partial Public Class FrmResultList
     ''' Collects every existing numbered file of the grid and passes them to the main form's
     ''' data-sheet printer, one page per file.
     ''' </summary>
-    Private Sub DSContPriint()
+    Private Sub DSContPrint()
         Dim ii As Integer
         Dim jj As Integer
         Dim KK As Integer
@@ -736,7 +736,7 @@ Partial Public Class FrmResultList
     End Sub
 
     Private Sub BtnContPrint_Click(sender As Object, e As EventArgs) Handles BtnContPrint.Click
-        Call DSContPriint()
+        Call DSContPrint()
     End Sub
 
     Private Sub BtnPSetup_Click(sender As Object, e As EventArgs) Handles BtnPSetup.Click
