@@ -185,7 +185,7 @@ Module AqtModule1
             t2(j) = qt1(N1) + wt2(j) '全経過時間
             Select Case Keisan
                 Case 0 'バウワーの式用
-                    T3(j) = CType(t2(j) / wt2(j), Single)
+                    T3(j) = t2(j) / wt2(j)
                 Case 1 '定体積法用
                     T3(j) = wt2(j)
             End Select
@@ -227,7 +227,7 @@ Module AqtModule1
             t2(j) = qt1(N1) + wt2(j) '全経過時間
             Select Case Keisan
                 Case 0 'バウワーの式用
-                    T3(j) = CType(t2(j) / wt2(j), Single)
+                    T3(j) = t2(j) / wt2(j)
                 Case 1 '定体積法用
                     T3(j) = wt2(j) * 10 '透水係数表示用倍率変更（2011/8/12)
             End Select
@@ -330,7 +330,7 @@ Module AqtModule1
 
             ' flgKUnit must be 0 to 5 to index valKUnit.
             If BMAX1 = 0 Then Throw New DivideByZeroException()
-            K999 = CType((2.3 * TT0 * CType(valKUnit(flgKUnit), Double)) / (12.56636 * TD99 * Math.Abs(BMAX1)), Single)
+            K999 = CType((2.3 * TT0 * valKUnit(flgKUnit)) / (12.56636 * TD99 * Math.Abs(BMAX1)), Single)
 
             ' Int rounds toward minus infinity, so K999 = 3.2E-5 gives log10 about -4.49, EX = -5,
             ' e1 = 3.2, K88 "3.20" and KEX "-5".

@@ -52,8 +52,6 @@ Public Class FrmChisou
 
         End If
 
-        FrNum = FreeFile()
-
         LoadTmg = 1
 
         Dim com As DataGridViewComboBoxColumn = DirectCast(CustomDGVChisou4.Columns(1), DataGridViewComboBoxColumn)
@@ -113,9 +111,7 @@ Public Class FrmChisou
 
             Dim MsgTtl1 As String = "簡易揚水試験"
             Dim MsgTxt1 As String = "ファイル " & WLFname & " の内容が変更されています。" & vbCrLf & vbCrLf & "変更を保存しますか。"
-            Dim Msg1 As DialogResult = MessageBox.Show(MsgTxt1, MsgTtl1, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
-
-            ans = Msg1
+            ans = MessageBox.Show(MsgTxt1, MsgTtl1, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Warning)
 
         Else
 
@@ -478,7 +474,6 @@ Public Class FrmChisou
 
                 TyujoName = .FileName
 
-                Pieces = Nothing
                 Pieces = TyujoName.Split(".")
                 ClmExt = Pieces(UBound(Pieces))
 

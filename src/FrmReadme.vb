@@ -42,7 +42,7 @@ Public Class FrmReadme
                 helpTxt = helpTxt & temp & vbCrLf
             Loop
             'ファイルを閉じる
-            FileClose(CInt(fileNum))
+            FileClose(fileNum)
         Else
             helpTxt = Howtofile & "ファイルがありません。" & vbCrLf & _
                         "EasyAQT2.exeと同じフォルダに" & Howtofile & "ファイルをコピーしてください。"
